@@ -7,7 +7,7 @@ Imports System.Threading
 ''' Drives controls as a user would: mouse events, paints and timer ticks.
 ''' </summary>
 Module Ui
-    Private Sub Raise(ByVal c As Control, ByVal method As String, ByVal e As EventArgs)
+    Sub Raise(ByVal c As Control, ByVal method As String, ByVal e As EventArgs)
         c.GetType().GetMethod(method, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(c, New Object() {e})
     End Sub
 
@@ -36,6 +36,26 @@ Module Ui
     Sub PaintOn(ByVal c As Control, ByVal g As Graphics)
         Raise(c, "OnPaint", New PaintEventArgs(g, c.ClientRectangle))
     End Sub
+
+    ''' <summary>
+    ''' Shows frm modally, as the program does, and runs act once it is on screen. False when frm
+    ''' was still open after ten seconds and had to be closed.
+    ''' </summary>
+    Function Modal(ByVal frm As Form, ByVal act As Action) As Boolean
+        Dim timedOut As Boolean
+        Dim t As New System.Windows.Forms.Timer With {.Interval = 10000}
+        AddHandler t.Tick, Sub()
+                               timedOut = True
+                               frm.Close()
+                           End Sub
+        AddHandler frm.Shown, Sub()
+                                  t.Start()
+                                  act()
+                              End Sub
+        frm.ShowDialog()
+        t.Dispose()
+        Return Not timedOut
+    End Function
 
     ''' <summary>
     ''' Lets the timers run until done is true or two seconds have passed.
