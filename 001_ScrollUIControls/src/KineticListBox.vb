@@ -13,6 +13,9 @@ Public Class KineticListBox
 
     Public Sub New()
         MyBase.New()
+        ' Scrollable's constructor made the window to read the DPI, before the list has a parent;
+        ' under Mono such a window stays with its hidden foster parent when the list starts hidden.
+        DestroyHandle()
         AddHandler MouseDown, MouseDownHandler
         AddHandler MouseUp, MouseUpHandler
         AddHandler MouseMove, MouseMoveHandler
