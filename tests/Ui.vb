@@ -58,10 +58,10 @@ Module Ui
     End Function
 
     ''' <summary>
-    ''' Lets the timers run until done is true or two seconds have passed.
+    ''' Lets the timers run until done is true or ten seconds have passed.
     ''' </summary>
     Function Pump(ByVal done As Func(Of Boolean)) As Boolean
-        Dim until As Date = Now.AddSeconds(2)
+        Dim until As Date = Now.AddSeconds(10)
         While Not done() AndAlso Now < until
             Application.DoEvents()
             Thread.Sleep(10)

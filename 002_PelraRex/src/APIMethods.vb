@@ -35,6 +35,7 @@ Public Class APIMethods
         End If
 
         Dim xml As XDocument = Helpers.GetXML(tmp)
+        If xml Is Nothing Then Return Nothing
         Dim myList = From i In xml.Descendants("dict") _
             Select New CallHistoryItem(i)
         Return myList.ToList
@@ -62,6 +63,7 @@ Public Class APIMethods
         End If
 
         Dim xml As XDocument = Helpers.GetXML(tmp)
+        If xml Is Nothing Then Return Nothing
         Dim myList = From i In xml.Descendants("topup") _
             Select New TopupItem(i)
         Return myList.ToList
@@ -215,7 +217,7 @@ Public Class CallHistoryItem
 End Class
 
 Public Class Constants
-    Private Shared ReadOnly BASE As String = "https://pelrarex.com/api/1.0/rest/pelrarex/"
+    Private Shared ReadOnly BASE As String = If(Environment.GetEnvironmentVariable("PELRAREX_API_BASE"), "https://pelrarex.com/api/1.0/rest/pelrarex/")
     Private Shared ReadOnly FORMAT As String = ".xml"
 
     Public Shared ReadOnly URL_BALANCE As String = BASE & "sim_balance" & FORMAT
