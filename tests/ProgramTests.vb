@@ -60,6 +60,23 @@ Public Class ProgramTests
     End Sub
 
     <Fact>
+    Public Sub DrawnControls_PaintAndDisposeUnsizedAndSurviveCollapsing()
+        Using bmp As New Bitmap(300, 120), g = Graphics.FromImage(bmp)
+            Using t As New NiceTextbox, a As New LoadingAnimation, nb As New NavBar(False, "Balance")
+                Ui.PaintOn(t, g)
+                Ui.PaintOn(a, g)
+                Assert.Equal("Balance", nb.Text)
+            End Using
+        End Using
+        ' Collapsed to nothing, as when a docked parent is minimized.
+        Using t As New NiceTextbox, nb As New NavBar, bar As New ThinProgressBar With {.Size = New Size(100, 4)}
+            t.Width = 0
+            nb.Height = 0
+            bar.Width = 0
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub NumberComparator_MatchesLocalAndInternationalForms()
         Dim c As New NumberComparator
         Assert.True(c.Equals("011123456", "+3211123456"))

@@ -155,8 +155,10 @@ Public Class Credit
 
     Private Sub HistoryDoneHandler(ByVal tu As List(Of CallHistoryItem))
 
-        ' A history result that arrives after the user has left the history view is discarded.
+        ' A history result that arrives after the user has left the history view is discarded; one
+        ' that arrives in it replaces the list, so two loads in a row do not show both.
         If LastRequest <> RequestTypes.his Then Exit Sub
+        lst.Clear()
 
         For Each MyItem As CallHistoryItem In tu
             lst.AddItem(New CallHistoryListItem(MyItem))
@@ -169,8 +171,10 @@ Public Class Credit
 
     Private Sub TopUpDoneHandler(ByVal tu As List(Of TopupItem))
 
-        ' A top-up result that arrives after the user has left the top-up view is discarded.
+        ' A top-up result that arrives after the user has left the top-up view is discarded; one
+        ' that arrives in it replaces the list.
         If LastRequest <> RequestTypes.top Then Exit Sub
+        lst.Clear()
 
         For Each MyItem As TopupItem In tu
             lst.AddItem(New TopUpListItem(MyItem))

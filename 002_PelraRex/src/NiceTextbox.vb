@@ -94,6 +94,7 @@ Public Class NiceTextbox
     Public Sub New()
         txt.BorderStyle = BorderStyle.None
         Me.Controls.Add(txt)
+        load()
     End Sub
 
     Private Sub NiceTextbox_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Click
@@ -124,7 +125,7 @@ Public Class NiceTextbox
         If Not buffer Is Nothing Then
             buffer.Dispose()
         End If
-        buffer = New Bitmap(Me.Width, Me.Height)
+        buffer = New Bitmap(Math.Max(1, Me.Width), Math.Max(1, Me.Height))
 
         Dim gr = Graphics.FromImage(buffer)
         Dim font As Font = New Font("Tahoma", 9, FontStyle.Regular)

@@ -75,6 +75,7 @@ Public Class SimpleContactStore
                 dictionary.Add(stoegad)
             End If
         Next
+        l2.Dispose()
     End Sub
 
     ''' <summary>

@@ -9,7 +9,7 @@ Public Class ImageButton
     Inherits Control
 
     ''' <summary>
-    ''' The three state images are released only on explicit disposal.
+    ''' The three state images are released on explicit disposal, and each one when it is replaced.
     ''' </summary>
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
         MyBase.Dispose(disposing)
@@ -36,6 +36,9 @@ Public Class ImageButton
         Set(ByVal value As Boolean)
             If value <> h Then
                 h = value
+                If Not bmpNormal Is Nothing Then bmpNormal.Dispose()
+                If Not bmpPressed Is Nothing Then bmpPressed.Dispose()
+                If Not bmpDisabled Is Nothing Then bmpDisabled.Dispose()
                 bmpNormal = Helpers.GetIcon(strNormal, h)
                 bmpPressed = Helpers.GetIcon(strPressed, h)
                 bmpDisabled = Helpers.GetIcon(strDisabled, h)
@@ -52,6 +55,7 @@ Public Class ImageButton
         End Get
         Set(ByVal value As String)
             strNormal = value
+            If Not bmpNormal Is Nothing Then bmpNormal.Dispose()
             bmpNormal = Helpers.GetIcon(strNormal, h)
         End Set
     End Property
@@ -62,6 +66,7 @@ Public Class ImageButton
         End Get
         Set(ByVal value As String)
             strPressed = value
+            If Not bmpPressed Is Nothing Then bmpPressed.Dispose()
             bmpPressed = Helpers.GetIcon(strPressed, h)
         End Set
     End Property
@@ -72,6 +77,7 @@ Public Class ImageButton
         End Get
         Set(ByVal value As String)
             strDisabled = value
+            If Not bmpDisabled Is Nothing Then bmpDisabled.Dispose()
             bmpDisabled = Helpers.GetIcon(strDisabled, h)
         End Set
     End Property

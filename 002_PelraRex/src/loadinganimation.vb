@@ -34,10 +34,11 @@ Public Class LoadingAnimation
     Public Sub New()
         tmr.Interval = 300
         tmr.Enabled = True
+        load()
     End Sub
 
     ''' <summary>
-    ''' The boxes are rebuilt on every resize. Each box starts at a fifth of the width and boxheight
+    ''' The boxes are built at construction and rebuilt on every resize. Each box starts at a fifth of the width and boxheight
     ''' is passed as its width. For a width of 100, boxes 16 wide start at x 0, 20, 40, 60 and 80,
     ''' with full height.
     ''' </summary>
@@ -82,13 +83,13 @@ Public Class LoadingAnimation
             For Each kotje In kotjes
                 gr.FillRectangle(myBrush, kotje)
             Next
+            myBrush.Dispose()
 
             ' teken de kop zwart
             myBrush = New SolidBrush(Color.Black)
             gr.FillRectangle(myBrush, kotjes(cur))
             myBrush.Dispose()
         End If
-        gr.Dispose()
     End Sub
 
     Private Sub LoadingAnimation_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize

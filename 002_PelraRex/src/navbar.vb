@@ -79,16 +79,16 @@ Public Class NavBar
 
     Public Sub New(ByVal halfsize As Boolean, ByVal txt As String)
         h = halfsize
-        Me.Text = txt
         loadimages()
         load()
+        Me.Text = txt
     End Sub
 
     Private Sub load()
         If Not buffer Is Nothing Then
             buffer.Dispose()
         End If
-        buffer = New Bitmap(Me.Width, Me.Height)
+        buffer = New Bitmap(Math.Max(1, Me.Width), Math.Max(1, Me.Height))
 
         DoTheDrawing()
     End Sub

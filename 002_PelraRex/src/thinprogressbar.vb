@@ -22,7 +22,7 @@ Public Class ThinProgressBar
         If Not buffer Is Nothing Then
             buffer.Dispose()
         End If
-        buffer = New Bitmap(Me.Width, Me.Height)
+        buffer = New Bitmap(Math.Max(1, Me.Width), Math.Max(1, Me.Height))
     End Sub
 
     ''' <summary>

@@ -4,7 +4,14 @@
 ' contact, its fields as attributes. With no such setting the address book is empty.
 
 Public Class OutlookSession
+    Implements IDisposable
     Private ReadOnly _contacts As New ContactFolder
+
+    ''' <summary>
+    ''' The address book is read whole when the session opens, so there is nothing to release.
+    ''' </summary>
+    Public Sub Dispose() Implements IDisposable.Dispose
+    End Sub
 
     Public ReadOnly Property Contacts() As ContactFolder
         Get
