@@ -107,7 +107,8 @@ Public Class ScrollUIControlsTests
 
     <Fact>
     Public Sub Scrollable_TapRaisesOnPressOnlyWithinFingerTolerance()
-        Dim lst = NewList(10, Nothing)
+        Dim rows As List(Of Row) = Nothing
+        Dim lst = NewList(10, rows)
         Dim presses As Integer
         AddHandler lst.OnPress, Sub(s, e) presses += 1
         Ui.Down(lst, 100, 100)
@@ -124,11 +125,31 @@ Public Class ScrollUIControlsTests
         Ui.Down(lst, 100, 100)
         Ui.Up(lst, 100, 100)
         Assert.Equal(1, presses)
+        ' Nor is one that stops a glide and drags on, but the next tap is.
+        Ui.Down(lst, 100, 150)
+        Ui.Move(lst, 100, 100)
+        Ui.Up(lst, 100, 100)
+        Ui.Drag(lst, 100, 100, 150)
+        Ui.Down(lst, 100, 100)
+        Ui.Up(lst, 100, 100)
+        Assert.Equal(2, presses)
+        ' A glide that has come to rest leaves nothing to stop: the next tap counts.
+        Ui.Down(lst, 100, 150)
+        Ui.Move(lst, 100, 100)
+        Ui.Up(lst, 100, 100)
+        Dim seen As Integer = Integer.MinValue, stillSince As Date = Now
+        Assert.True(Ui.Pump(Function()
+                                If rows(0).Location <> seen Then seen = rows(0).Location : stillSince = Now
+                                Return Now > stillSince.AddMilliseconds(500)
+                            End Function))
+        Ui.Down(lst, 100, 100)
+        Ui.Up(lst, 100, 100)
+        Assert.Equal(3, presses)
 
         lst.StopScrolling()
         Ui.Down(lst, 100, 100)
         Ui.Up(lst, 100, 100)
-        Assert.Equal(1, presses)
+        Assert.Equal(3, presses)
     End Sub
 
     <Fact>
@@ -170,7 +191,7 @@ Public Class ScrollUIControlsTests
     End Sub
 
     <Fact>
-    Public Sub ScrollPanel_TotalHeightOnlyGrowsAndShortContentNeverMoves()
+    Public Sub ScrollPanel_TotalHeightOnlyGrowsAndShortContentStaysAtTheTop()
         Dim pnl As New Panel With {.Size = New Size(240, 200)}
         Dim low As New Label With {.Size = New Size(100, 40)}
         pnl.AddControl(low, New Point(0, 100))
@@ -183,5 +204,11 @@ Public Class ScrollUIControlsTests
         Assert.Equal(350, pnl.Total)
         pnl.AddControl(New Label With {.Size = New Size(100, 40)}, New Point(0, 10))
         Assert.Equal(350, pnl.Total)
+
+        ' Scrolled up, then made taller than its content: it snaps back to the top.
+        Ui.Drag(low, 5, 30, 5)
+        Assert.Equal(-25, pnl.ScrollPosition)
+        pnl.Height = 400
+        Assert.True(Ui.Pump(Function() pnl.ScrollPosition = 0))
     End Sub
 End Class

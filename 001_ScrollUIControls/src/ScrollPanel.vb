@@ -85,8 +85,8 @@ Public Class ScrollPanel
     End Function
 
     Protected Overrides Sub ScrollItems(ByVal offset As Integer)
-        ' Content no taller than the panel never moves.
-        If TotalHeight > Height Then
+        ' Content no taller than the panel moves only while it is off the top, so that it gets back.
+        If TotalHeight > Height OrElse Position <> 0 Then
             Position += offset
         End If
     End Sub

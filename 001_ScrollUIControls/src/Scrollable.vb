@@ -147,10 +147,10 @@ Public MustInherit Class Scrollable
                     RaiseEvent OnPress(Me, e)
                     ' A tap leaves no leftover motion.
                     Velocity = 0
-                Else
-                    CancelClick = False
                 End If
             End If
+            ' The press that stopped motion ends here, whether it was a tap or a drag.
+            CancelClick = False
         End If
     End Sub
 
@@ -193,10 +193,11 @@ Public MustInherit Class Scrollable
             Dim t As Single = AnimationTimer.Interval / MaxVelocity
             Dim dy As Single = t * Velocity
 
-            ' Below one pixel per tick, motion gives way to snapping back.
+            ' Below one pixel per tick, motion stops and gives way to snapping back.
             If Math.Abs(dy) >= 1 Then
                 ScrollItems(CInt(dy))
             Else
+                Velocity = 0
                 If Not (GetPosition() = 0) Then
                     If (GetPosition() > 0) Then
                         ' Moves back 20 percent of the overshoot, at least 1 pixel: position 30
