@@ -77,9 +77,7 @@ Public Class ScrollUIControlsTests
         Dim rows As List(Of Row) = Nothing
         Dim lst = NewList(20, rows)
         Dim first = rows(0)
-        Ui.Down(lst, 20, 150)
-        Ui.Move(lst, 20, 130)
-        Ui.Up(lst, 20, 130)
+        Ui.Flick(lst, 20, 150, 130)
         Assert.Equal(-20, first.Location)
         Assert.True(Ui.Pump(Function() first.Location < -60))
     End Sub
@@ -119,24 +117,18 @@ Public Class ScrollUIControlsTests
         Assert.Equal(1, presses)
 
         ' A press that stops a glide is not a tap.
-        Ui.Down(lst, 100, 150)
-        Ui.Move(lst, 100, 100)
-        Ui.Up(lst, 100, 100)
+        Ui.Flick(lst, 100, 150, 100)
         Ui.Down(lst, 100, 100)
         Ui.Up(lst, 100, 100)
         Assert.Equal(1, presses)
         ' Nor is one that stops a glide and drags on, but the next tap is.
-        Ui.Down(lst, 100, 150)
-        Ui.Move(lst, 100, 100)
-        Ui.Up(lst, 100, 100)
+        Ui.Flick(lst, 100, 150, 100)
         Ui.Drag(lst, 100, 100, 150)
         Ui.Down(lst, 100, 100)
         Ui.Up(lst, 100, 100)
         Assert.Equal(2, presses)
         ' A glide that has come to rest leaves nothing to stop: the next tap counts.
-        Ui.Down(lst, 100, 150)
-        Ui.Move(lst, 100, 100)
-        Ui.Up(lst, 100, 100)
+        Ui.Flick(lst, 100, 150, 100)
         Dim seen As Integer = Integer.MinValue, stillSince As Date = Now
         Assert.True(Ui.Pump(Function()
                                 If rows(0).Location <> seen Then seen = rows(0).Location : stillSince = Now

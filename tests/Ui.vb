@@ -33,6 +33,15 @@ Module Ui
         Up(c, x, y2)
     End Sub
 
+    ''' <summary>
+    ''' A quick drag: released at once, so it leaves the content gliding.
+    ''' </summary>
+    Sub Flick(ByVal c As Control, ByVal x As Integer, ByVal y1 As Integer, ByVal y2 As Integer)
+        Down(c, x, y1)
+        Move(c, x, y2)
+        Up(c, x, y2)
+    End Sub
+
     Sub PaintOn(ByVal c As Control, ByVal g As Graphics)
         Raise(c, "OnPaint", New PaintEventArgs(g, c.ClientRectangle))
     End Sub
