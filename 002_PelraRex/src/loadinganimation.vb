@@ -38,9 +38,9 @@ Public Class LoadingAnimation
     End Sub
 
     ''' <summary>
-    ''' The boxes are built at construction and rebuilt on every resize. Each box starts at a fifth of the width and boxheight
-    ''' is passed as its width. For a width of 100, boxes 16 wide start at x 0, 20, 40, 60 and 80,
-    ''' with full height.
+    ''' The boxes are built at construction and rebuilt on every resize. Each box starts at a fifth
+    ''' of the width and boxheight is passed as its width. For a width of 100, boxes 16 wide start
+    ''' at x 0, 20, 40, 60 and 80, with full height.
     ''' </summary>
     Private Sub load()
         Dim fullheight As Integer = Me.Height
