@@ -73,7 +73,7 @@ Public Class Credit
 
     Private buffer As Bitmap
     Private h As Boolean
-    Private my100 As Integer = 100
+    Private buttonRowHeight As Integer = 100
     Private LastRequest As RequestTypes = RequestTypes.bal
     Private lang As Resources.ResourceManager = New Resources.ResourceManager("PelraRex.Strings", GetType(About).Assembly)
 
@@ -109,7 +109,7 @@ Public Class Credit
             btnHistory.Halfsize = True
             btnTopups.Halfsize = True
             dat.Halfsize = True
-            my100 = 50
+            buttonRowHeight = 50
         End If
 
         NavBar1.Text = lang.GetString("balance")
@@ -198,9 +198,9 @@ Public Class Credit
         MyB.Dispose()
 
         ' The logo is centred horizontally and placed at 90% of the vertical free space left after
-        ' reserving my100. For example, width 480 with a 200-pixel logo gives x = 140. Height 640,
-        ' a 100-pixel logo and my100 = 100 give y = 396.
-        bG.DrawImage(img, CInt((Me.Width - img.Width) / 2), CInt(0.9 * (Me.Height - img.Height - my100)))
+        ' reserving the height of the button row. For example, width 480 with a 200-pixel logo gives
+        ' x = 140. Height 640, a 100-pixel logo and buttonRowHeight = 100 give y = 396.
+        bG.DrawImage(img, CInt((Me.Width - img.Width) / 2), CInt(0.9 * (Me.Height - img.Height - buttonRowHeight)))
         img.Dispose()
 
         bG.Dispose()

@@ -42,22 +42,22 @@ Public Class NumberComparator
         End If
 
         Dim y_isint As Boolean
-        Dim y_rest2 As String
+        Dim y_rest As String
         If y.StartsWith("+") Then
             y_cc = y.Substring(1, 2)
-            y_rest2 = y.Substring(3)
+            y_rest = y.Substring(3)
             y_isint = True
         ElseIf y.StartsWith("00") Then
             y_cc = y.Substring(2, 2)
-            y_rest2 = y.Substring(4)
+            y_rest = y.Substring(4)
             y_isint = True
         ElseIf y.StartsWith("0") Then
-            y_rest2 = y.Substring(1)
+            y_rest = y.Substring(1)
         Else
-            y_rest2 = y
+            y_rest = y
         End If
 
-        If x_rest = y_rest2 Then
+        If x_rest = y_rest Then
             ' Only if both international, check the country code
             If x_isint AndAlso y_isint Then
                 If x_cc = y_cc Then

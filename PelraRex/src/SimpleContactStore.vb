@@ -35,47 +35,47 @@ Public Class SimpleContactStore
             End If
         Next
         Dim ncomp As New NumberComparator()
-        Dim l2 = New OutlookSession()
-        Dim j As Integer = l2.Contacts.Items.Count()
+        Dim session = New OutlookSession()
+        Dim j As Integer = session.Contacts.Items.Count()
 
         For i = 0 To j - 1
-            Dim c = l2.Contacts.Items(i)
-            Dim stoegad As SimpleContact
+            Dim c = session.Contacts.Items(i)
+            Dim sc As SimpleContact
             ' So much code duplication...
             ' mobiel
-            Dim found As Boolean = GetSC(nums, ncomp, c.MobileTelephoneNumber, c, stoegad)
+            Dim found As Boolean = GetSC(nums, ncomp, c.MobileTelephoneNumber, c, sc)
             ' Phone fields are tried in this order and the first match wins, so a contact with
             ' several matching numbers is listed once, under the earliest field.
             If Not found Then
-                found = GetSC(nums, ncomp, c.HomeTelephoneNumber, c, stoegad)
+                found = GetSC(nums, ncomp, c.HomeTelephoneNumber, c, sc)
             End If
             If Not found Then
-                found = GetSC(nums, ncomp, c.Home2TelephoneNumber, c, stoegad)
+                found = GetSC(nums, ncomp, c.Home2TelephoneNumber, c, sc)
             End If
 
             If Not found Then
-                found = GetSC(nums, ncomp, c.AssistantTelephoneNumber, c, stoegad)
+                found = GetSC(nums, ncomp, c.AssistantTelephoneNumber, c, sc)
             End If
             If Not found Then
-                found = GetSC(nums, ncomp, c.Business2TelephoneNumber, c, stoegad)
+                found = GetSC(nums, ncomp, c.Business2TelephoneNumber, c, sc)
             End If
             If Not found Then
-                found = GetSC(nums, ncomp, c.BusinessTelephoneNumber, c, stoegad)
+                found = GetSC(nums, ncomp, c.BusinessTelephoneNumber, c, sc)
             End If
             If Not found Then
-                found = GetSC(nums, ncomp, c.CarTelephoneNumber, c, stoegad)
+                found = GetSC(nums, ncomp, c.CarTelephoneNumber, c, sc)
             End If
             If Not found Then
-                found = GetSC(nums, ncomp, c.CompanyTelephoneNumber, c, stoegad)
+                found = GetSC(nums, ncomp, c.CompanyTelephoneNumber, c, sc)
             End If
             If Not found Then
-                found = GetSC(nums, ncomp, c.RadioTelephoneNumber, c, stoegad)
+                found = GetSC(nums, ncomp, c.RadioTelephoneNumber, c, sc)
             End If
             If found Then
-                dictionary.Add(stoegad)
+                dictionary.Add(sc)
             End If
         Next
-        l2.Dispose()
+        session.Dispose()
     End Sub
 
     ''' <summary>

@@ -39,18 +39,18 @@ Public Class LoadingAnimation
 
     ''' <summary>
     ''' The boxes are built at construction and rebuilt on every resize. Each box starts at a fifth
-    ''' of the width and boxheight is passed as its width. For a width of 100, boxes 16 wide start
-    ''' at x 0, 20, 40, 60 and 80, with full height.
+    ''' of the width and fills 80% of that slot. For a width of 100, boxes 16 wide start at x 0,
+    ''' 20, 40, 60 and 80, with full height.
     ''' </summary>
     Private Sub load()
         Dim fullheight As Integer = Me.Height
-        Dim boxheight As Integer
-        Dim boxwidth As Integer = Me.Width \ 5
-        boxheight = CInt(0.8 * boxwidth)
+        Dim boxwidth As Integer
+        Dim slotwidth As Integer = Me.Width \ 5
+        boxwidth = CInt(0.8 * slotwidth)
 
         kotjes.Clear()
         For i = 0 To 4
-            kotjes.Add(New Rectangle(i * boxwidth, 0, boxheight, fullheight))
+            kotjes.Add(New Rectangle(i * slotwidth, 0, boxwidth, fullheight))
         Next
 
     End Sub

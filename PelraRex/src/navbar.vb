@@ -143,8 +143,8 @@ Public Class NavBar
         idx += 1
 
         ' backbutton text
-        Dim Verdana10 = New Font("Tahoma", 10, FontStyle.Regular)
-        Dim bbtsize = gr.MeasureString(bbt, Verdana10)
+        Dim Tahoma10 = New Font("Tahoma", 10, FontStyle.Regular)
+        Dim bbtsize = gr.MeasureString(bbt, Tahoma10)
         ' The middle piece is 10% wider than the text: 50 px of text gives 55 px.
         Dim bbtpixw = CInt(1.1 * bbtsize.Width)
         Dim y = (Me.Height - bbtsize.Height) / 2
@@ -155,8 +155,8 @@ Public Class NavBar
         myBrush.Dispose()
         ' backbutton tekst
         myBrush = New SolidBrush(Color.White)
-        gr.DrawString(bbt, Verdana10, myBrush, xTo, y)
-        Verdana10.Dispose()
+        gr.DrawString(bbt, Tahoma10, myBrush, xTo, y)
+        Tahoma10.Dispose()
         myBrush.Dispose()
         xTo = xTo + bbtpixw
         idx += 1
@@ -169,12 +169,12 @@ Public Class NavBar
         xTo = bbw + img(idx).Width
 
         ' Text
-        Dim Verdana11bold = New Font("Tahoma", 11, FontStyle.Bold)
+        Dim Tahoma11bold = New Font("Tahoma", 11, FontStyle.Bold)
         myBrush = New SolidBrush(Color.Black)
-        y = (Me.Height - gr.MeasureString(Me.Text, Verdana11bold).Height) / 2
-        gr.DrawString(Me.Text, Verdana11bold, myBrush, xTo, y)
+        y = (Me.Height - gr.MeasureString(Me.Text, Tahoma11bold).Height) / 2
+        gr.DrawString(Me.Text, Tahoma11bold, myBrush, xTo, y)
         myBrush.Dispose()
-        Verdana11bold.Dispose()
+        Tahoma11bold.Dispose()
 
         gr.Dispose()
     End Sub
