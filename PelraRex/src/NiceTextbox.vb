@@ -68,7 +68,7 @@ Public Class NiceTextbox
         End Get
         Set(ByVal value As Boolean)
             If value = True Then
-                txt.PasswordChar = Chr(42)
+                txt.PasswordChar = "*"c
             Else
                 txt.PasswordChar = ChrW(0)
             End If
@@ -158,7 +158,7 @@ Public Class NiceTextbox
 
 
     Private Sub NiceTextbox_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
-        e.Graphics.DrawImage(CType(buffer, Image), 0, 0)
+        e.Graphics.DrawImage(buffer, 0, 0)
     End Sub
 
     Private Sub NiceTextbox_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.GotFocus

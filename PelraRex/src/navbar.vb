@@ -118,7 +118,7 @@ Public Class NavBar
     ''' The buffer covers the whole control, so the background is not painted separately.
     ''' </summary>
     Protected Overrides Sub OnPaint(ByVal e As System.Windows.Forms.PaintEventArgs)
-        e.Graphics.DrawImage(CType(buffer, Image), 0, 0)
+        e.Graphics.DrawImage(buffer, 0, 0)
     End Sub
 
     Protected Overrides Sub OnPaintBackground(ByVal e As System.Windows.Forms.PaintEventArgs)

@@ -11,7 +11,7 @@ Public Class ThinProgressBar
     Private val As Single
 
     Protected Overrides Sub OnPaint(ByVal e As System.Windows.Forms.PaintEventArgs)
-        e.Graphics.DrawImage(CType(buffer, Image), 0, 0)
+        e.Graphics.DrawImage(buffer, 0, 0)
     End Sub
 
     Protected Overrides Sub OnPaintBackground(ByVal e As System.Windows.Forms.PaintEventArgs)

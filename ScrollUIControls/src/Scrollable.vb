@@ -1,5 +1,3 @@
-Imports System.Drawing.Point
-
 Public MustInherit Class Scrollable
     Inherits UserControl
 
