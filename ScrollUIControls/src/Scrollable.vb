@@ -94,8 +94,7 @@ Public MustInherit Class Scrollable
             ' Helpers.GetAbsolute against Me.
             MouseDownPoint = Helpers.GetAbsolute(New Point(e.X, e.Y), sender, Me)
             PreviousPoint = MouseDownPoint
-            ' Ticks are 100 ns units, so dividing by 10^4 gives milliseconds.
-            LastMouseDownMiliseconds = Now.Ticks / 10 ^ 4
+            LastMouseDownMiliseconds = Now.Ticks / TimeSpan.TicksPerMillisecond
         End If
     End Sub
 
@@ -126,7 +125,7 @@ Public MustInherit Class Scrollable
     Private Sub UpHandler(ByVal sender As Control, ByVal e As MouseEventArgs)
         If e.Button = MouseButtons.Left AndAlso Not ScrollLock Then
             'Check if user was flicking
-            If ((Now.Ticks / 10 ^ 4) - LastMouseDownMiliseconds) <= MilisecondsToCancelFlick Then
+            If ((Now.Ticks / TimeSpan.TicksPerMillisecond) - LastMouseDownMiliseconds) <= MilisecondsToCancelFlick Then
                 ' Clamped to plus or minus 1000. At 96 DPI the factor is about 52.2, so 10 pixels
                 ' dragged gives about 522.
                 Velocity = Math.Min(Math.Max(DragDistanceFactor * (DraggedDistance), -MaxVelocity), MaxVelocity)
